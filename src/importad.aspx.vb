@@ -19,6 +19,7 @@ Imports Telerik.Web.UI
 
 Partial Class admin_passwordresetportal_users_importad
     Inherits System.Web.UI.Page
+    Implements System.Web.SessionState.IRequiresSessionState
 
     ''' <summary>
     ''' Holds the SIDs of groups already expanded during one membership walk.
@@ -609,8 +610,7 @@ Partial Class admin_passwordresetportal_users_importad
 
             For i As Integer = AddNewUserListBox.Items.Count - 1 To 0 Step -1
                 If AddNewUserListBox.Items(i).Selected Then
-                    SearchResultsListBox.Items.Add(AddNewUserListBox.SelectedItem)
-                    AddNewUserListBox.Items.Remove(AddNewUserListBox.SelectedItem)
+                    SearchResultsListBox.Items.Add(AddNewUserListBox.Items(i))
                 End If
             Next
         Else
