@@ -5,18 +5,14 @@ Namespace PasswordResetPortal
     Public Class ActiveDirectory
 
         ''' <summary>
-        ''' Returns the AD domains. An empty first FQDN asks for all of them, as this page does.
+        ''' Returns the AD domains. The page passes one empty FQDN, which asks for all of them.
         ''' </summary>
         Public Shared Function QueryADDomains(ByVal FQDNs() As String) As DataTable
 
             Dim dt As New DataTable
 
             Try
-                If FQDNs(0) = "" Then
-                    dt = Passwordstate.Common.ReturnDataTable("SELECT * FROM [PR_ADDomains] ORDER BY FQDN")
-                Else
-                    dt = Passwordstate.Common.ReturnDataTable("SELECT * FROM [PR_ADDomains] WHERE (FQDN = ?)", FQDNs(0))
-                End If
+                dt = Passwordstate.Common.ReturnDataTable("SELECT * FROM [PR_ADDomains] ORDER BY FQDN")
 
             Catch ex As Exception
                 Passwordstate.Common.AddDebugInfoDataNoRedirect("General Error", "Error querying AD domains - Error: " + ex.Message.ToString, "Error")

@@ -101,6 +101,25 @@ Namespace Telerik.Web.UI
             Return State
         End Function
 
+        ' Writes the items as <option>s, each on one line so that no indentation gets into its text.
+        ' The option values are the items' indexes; an item's ToolTip is the option's title.
+        Friend Sub RenderOptions(ByVal writer As HtmlTextWriter, ByVal IsSelected As Func(Of Integer, Boolean))
+            For i As Integer = 0 To Count - 1
+                writer.WriteBeginTag("option")
+                writer.WriteAttribute("value", i.ToString())
+                If Me(i).ToolTip <> "" Then
+                    writer.WriteAttribute("title", Me(i).ToolTip, True)
+                End If
+                If IsSelected(i) Then
+                    writer.WriteAttribute("selected", "selected")
+                End If
+                writer.Write(HtmlTextWriter.TagRightChar)
+                writer.WriteEncodedText(Me(i).Text)
+                writer.WriteEndTag("option")
+                writer.WriteLine()
+            Next
+        End Sub
+
         Friend Sub LoadItems(ByVal State As ArrayList)
             Clear()
             For Each ItemState As ArrayList In State

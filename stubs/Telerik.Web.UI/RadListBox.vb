@@ -145,22 +145,8 @@ Namespace Telerik.Web.UI
             MyBase.AddAttributesToRender(writer)
         End Sub
 
-        ' Each option written on one line, so that no indentation gets into its text.
         Protected Overrides Sub RenderContents(ByVal writer As HtmlTextWriter)
-            For i As Integer = 0 To Items.Count - 1
-                writer.WriteBeginTag("option")
-                writer.WriteAttribute("value", i.ToString())
-                If Items(i).ToolTip <> "" Then
-                    writer.WriteAttribute("title", Items(i).ToolTip, True)
-                End If
-                If Items(i).Selected Then
-                    writer.WriteAttribute("selected", "selected")
-                End If
-                writer.Write(HtmlTextWriter.TagRightChar)
-                writer.WriteEncodedText(Items(i).Text)
-                writer.WriteEndTag("option")
-                writer.WriteLine()
-            Next
+            Items.RenderOptions(writer, Function(i) Items(i).Selected)
         End Sub
 
     End Class
