@@ -13,9 +13,11 @@ if LDAPTLS_REQCERT=never ldapsearch -H $URI -x -s base -b "" -o nettimeout=3 nam
 fi
 
 # A throwaway CA and a server certificate for 127.0.0.1 (Novell's SslStream matches the
-# connect name against subjectAltName and takes only what Mono's store trusts).
+# connect name against subjectAltName and takes only what Mono's store trusts). Each CA gets its
+# own name: Mono's store files a CA under its name's hash, and cert-sync, adding a new CA and
+# removing an older one of the same name, deletes that one file.
 if [ ! -f "$STATE/server.crt" ]; then
-  openssl req -x509 -newkey rsa:2048 -nodes -days 3650 -subj "/CN=corp.example test CA" \
+  openssl req -x509 -newkey rsa:2048 -nodes -days 3650 -subj "/CN=corp.example test CA $(date +%s%N)" \
     -keyout "$STATE/ca.key" -out "$STATE/ca.crt" 2>/dev/null
   openssl req -newkey rsa:2048 -nodes -subj "/CN=127.0.0.1" \
     -keyout "$STATE/server.key" -out "$STATE/server.csr" 2>/dev/null
