@@ -14,7 +14,6 @@ Namespace Telerik.Web.UI
     Public Enum RadListBoxSort
         None
         Ascending
-        Descending
     End Enum
 
     Public Class RadListBoxItem
@@ -81,18 +80,13 @@ Namespace Telerik.Web.UI
             Next
         End Sub
 
-        ' Orders the items by Text as Sort says (a stable sort; None leaves them as they are).
+        ' Orders the items by Text when Sort is Ascending (a stable sort; None leaves them as they are).
         Public Sub SortItems()
-            Dim Sorted As List(Of RadListBoxItem)
-
             If Sort = RadListBoxSort.None Then
                 Return
-            ElseIf Sort = RadListBoxSort.Ascending Then
-                Sorted = Items.OrderBy(Function(Item) Item.Text, StringComparer.CurrentCulture).ToList()
-            Else
-                Sorted = Items.OrderByDescending(Function(Item) Item.Text, StringComparer.CurrentCulture).ToList()
             End If
 
+            Dim Sorted As List(Of RadListBoxItem) = Items.OrderBy(Function(Item) Item.Text, StringComparer.CurrentCulture).ToList()
             Items.Clear()
             For Each Item As RadListBoxItem In Sorted
                 Items.Add(Item)
