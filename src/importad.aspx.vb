@@ -26,6 +26,12 @@ Partial Class admin_passwordresetportal_users_importad
     ''' </summary>
     Public SecurityGroupProcessed As New DataTable
 
+    ''' <summary>
+    ''' Set when a changed search term has been searched in this postback, so that the search
+    ''' button, whose click is raised after the change, does not search again.
+    ''' </summary>
+    Private SearchTermSearched As Boolean
+
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         If Not Page.IsPostBack Then
@@ -121,6 +127,10 @@ Partial Class admin_passwordresetportal_users_importad
 
     Protected Sub SearchButton_Click(sender As Object, e As ImageClickEventArgs) Handles SearchButton.Click
 
+        If SearchTermSearched Then
+            Return
+        End If
+
         SearchResultsListBox.Items.Clear()
 
         ' A lone asterisk is refused because the surrounding wildcards would turn it into a match
@@ -185,7 +195,8 @@ Partial Class admin_passwordresetportal_users_importad
 
                 DirectorySearcher.Filter = "(&(objectClass=group)(cn=*" + FilterString + "*))"
 
-                For Each SearchResult In DirectorySearcher.FindAll
+                Dim SearchResults As SearchResultCollection = DirectorySearcher.FindAll
+                For Each SearchResult In SearchResults
                     FoundAny = True
 
                     ' objectSID is returned as raw bytes. The SID string is used as the item value
@@ -202,6 +213,10 @@ Partial Class admin_passwordresetportal_users_importad
 
                     SearchResultsListBox.Items.Add(newItem)
                 Next
+
+                SearchResults.Dispose()
+                DirectorySearcher.Dispose()
+                DirectoryEntry.Dispose()
 
                 If FoundAny = False Then
                     StatusLabel.Text = "Status: Security Group not found"
@@ -240,6 +255,7 @@ Partial Class admin_passwordresetportal_users_importad
         ' halves are joined, then divided by -8.64E+11 ticks per day to give positive days. For
         ' example, -36288000000000 / -8.64E+11 = 42.
         iMaxPwdAgeInDays = CInt(CDbl(((obj.HighPart * (2 ^ 32)) + obj.LowPart)) / -8.64E+11)
+        objRoot.Dispose()
         Return iMaxPwdAgeInDays
 
     End Function
@@ -287,7 +303,8 @@ Partial Class admin_passwordresetportal_users_importad
                 ' substring of the SAM account name, surname or given name.
                 DirectorySearcher.Filter = "(&(|(objectcategory=user)(objectClass=msDS-ManagedServiceAccount)(objectClass=msDS-GroupManagedServiceAccount))(|(SAMAccountName=*" + FilterString + "*)(sn=*" + FilterString + "*)(givenname=*" + FilterString + "*)))"
 
-                For Each SearchResult In DirectorySearcher.FindAll
+                Dim SearchResults As SearchResultCollection = DirectorySearcher.FindAll
+                For Each SearchResult In SearchResults
 
                     Name = SearchResult.GetDirectoryEntry.Properties("name").Value
                     ' The logon name is the NetBIOS domain, a backslash and the SAM account name,
@@ -322,6 +339,10 @@ Partial Class admin_passwordresetportal_users_importad
                         FoundAny = True
                     End If
                 Next
+
+                SearchResults.Dispose()
+                DirectorySearcher.Dispose()
+                DirectoryEntry.Dispose()
 
                 If FoundAny = False Then
                     StatusLabel.Text = "Status: User not found"
@@ -378,6 +399,9 @@ Partial Class admin_passwordresetportal_users_importad
     End Sub
 
     Protected Sub SearchTextBox_TextChanged(sender As Object, e As EventArgs) Handles SearchTextBox.TextChanged
+
+        SearchResultsListBox.Items.Clear()
+        SearchTermSearched = True
 
         If SearchTextBox.Text <> "*" Then
 
@@ -508,6 +532,9 @@ Partial Class admin_passwordresetportal_users_importad
                                         Next k
                                     End If
 
+                                    srcR.Dispose()
+                                    objDE.Dispose()
+
 
                                     If FoundPSO = True Then
                                         Const MaximumPasswordAgeString As String = "msDS-MaximumPasswordAge"
@@ -523,8 +550,8 @@ Partial Class admin_passwordresetportal_users_importad
 
                                         adSearch.PropertiesToLoad.AddRange(New String(0) {"msDS-MaximumPasswordAge"})
 
-                                        ' If the PSO lookup throws, MaximumPasswordAge stays at 0
-                                        ' rather than falling back to the domain default.
+                                        ' If the PSO lookup throws or finds no PSO, the error is
+                                        ' logged and the user gets the domain-wide maximum.
                                         Try
                                             Dim searchResults As SearchResultCollection = adSearch.FindAll
                                             Dim longNegativeValue As Long = DirectCast(searchResults(0).Properties(MaximumPasswordAgeString)(0), Long)
@@ -537,9 +564,11 @@ Partial Class admin_passwordresetportal_users_importad
                                             maxPasswordAge = CType(longValue / TimeSpan.TicksPerDay, Double)
 
                                             MaximumPasswordAge = maxPasswordAge
+                                            searchResults.Dispose()
 
                                         Catch ex As Exception
-
+                                            Passwordstate.Common.AddDebugInfoDataNoRedirect("General Error", "Error querying the resultant PSO of " & UserID & " - Error: " + ex.Message.ToString, "Error")
+                                            MaximumPasswordAge = DefaultMaxPwdAgeInDays
                                         End Try
 
                                         adSearch.Dispose()
@@ -588,7 +617,7 @@ Partial Class admin_passwordresetportal_users_importad
             If SearchResultsListBox.Items(i).Selected Then
 
                 If CType(SearchResultsListBox.Items(i), WebControl).Attributes("MemberType") = "Active Directory Security Group" Then
-                    QuerySecurityGroupMembership(CType(SearchResultsListBox.SelectedItem, ControlItem).Text, ADDomainComboBox.SelectedItem.Text, CType(ADDomainComboBox.SelectedItem, WebControl).Attributes("DomainControllerFQDN").ToString, SearchResultsListBox.SelectedItem.Value)
+                    QuerySecurityGroupMembership(CType(SearchResultsListBox.Items(i), ControlItem).Text, ADDomainComboBox.SelectedItem.Text, CType(ADDomainComboBox.SelectedItem, WebControl).Attributes("DomainControllerFQDN").ToString, SearchResultsListBox.Items(i).Value)
 
                 Else
                     AddNewUserListBox.Items.Add(SearchResultsListBox.SelectedItem)
@@ -708,20 +737,24 @@ Partial Class admin_passwordresetportal_users_importad
                         ' guard covers a single Add click.
                         If Passwordstate.Common.QueryValueExistsInDataTable(SecurityGroupProcessed, "ObjectSID", item.Sid.Value) = False Then
 
-                            ' FQDN is replaced with the nested group's own domain, so that
-                            ' domain's NetBIOS name is used as the fallback for its members.
+                            ' The nested group's own domain is passed as its FQDN, so that
+                            ' domain's NetBIOS name is used as the fallback for its members, and
+                            ' this group's later members keep this group's FQDN.
                             ' DomainControllerFQDN is passed on unchanged, so the nested lookup
                             ' still binds to the same server.
-                            FQDN = Passwordstate.ActiveDirectory.GetDomainFQDN(item.DistinguishedName)
-                            QuerySecurityGroupMembership(item.Name, FQDN, DomainControllerFQDN, item.Sid.Value)
+                            Dim NestedFQDN As String = Passwordstate.ActiveDirectory.GetDomainFQDN(item.DistinguishedName)
+                            QuerySecurityGroupMembership(item.Name, NestedFQDN, DomainControllerFQDN, item.Sid.Value)
 
                         End If
 
                     End If
 
                 Next
+
+                GroupPrincipal.Dispose()
             End If
 
+            PrincipalContext.Dispose()
             dtADDomains.Dispose()
 
         Catch ex As Exception
@@ -736,9 +769,10 @@ Partial Class admin_passwordresetportal_users_importad
     Public Function GetUsersNetBIOSDomain(ByVal FQDN As String) As String
 
         Dim NetBIOSName As String = ""
+        Dim connection As OleDbConnection = Nothing
 
         Try
-            Dim connection As New OleDbConnection("Provider=SQLNCLI11;" & ConfigurationManager.ConnectionStrings("PasswordstateConnectionString").ConnectionString)
+            connection = New OleDbConnection("Provider=SQLNCLI11;" & ConfigurationManager.ConnectionStrings("PasswordstateConnectionString").ConnectionString)
             connection.Open()
 
             Dim sql As String
@@ -763,11 +797,14 @@ Partial Class admin_passwordresetportal_users_importad
 
             objDataReader.Dispose()
             objCommand.Dispose()
-            connection.Dispose()
 
         Catch ex As Exception
             Passwordstate.Common.AddDebugInfoDataNoRedirect("General Error", "Error querying Active Directory - Error: " + ex.Message.ToString, "Error")
             HttpContext.Current.Response.Redirect("/error/aderror.aspx?FQDN=" & HttpContext.Current.Server.UrlEncode(ADDomainComboBox.SelectedItem.Text) & "&netbiosname=" & HttpContext.Current.Server.UrlEncode(ADDomainComboBox.SelectedValue))
+        Finally
+            If connection IsNot Nothing Then
+                connection.Dispose()
+            End If
         End Try
 
         Return NetBIOSName

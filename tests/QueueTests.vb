@@ -10,6 +10,11 @@ Public Class QueueTests
 
         Page.SelectAndClick("SearchResultsListBox", "AddButton", "Helpdesk Staff")
         Assert.Equal({"Alice Andrews (corp\alice)", "Bob Baker (corp\bob)", "Carol Clark (corp\carol)"}, Page.Titles("AddNewUserListBox"))
+
+        ' Each selected group brings its own members.
+        Page.Search("e")
+        Page.SelectAndClick("SearchResultsListBox", "AddButton", "Finance Team", "Helpdesk Staff")
+        Assert.Equal({"Alice Andrews", "Bob Baker", "Carol Clark", "Dave Davis"}, Page.Options("AddNewUserListBox"))
     End Sub
 
     <Fact>

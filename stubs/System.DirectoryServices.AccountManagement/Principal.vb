@@ -4,6 +4,7 @@
 Namespace System.DirectoryServices.AccountManagement
 
     Public Class Principal
+        Implements IDisposable
 
         Friend Entry As DirectoryEntry
 
@@ -30,6 +31,12 @@ Namespace System.DirectoryServices.AccountManagement
             ' that order.
             Dim Classes As List(Of Object) = Entry.Properties("objectClass").Values
             StructuralObjectClass = Classes(Classes.Count - 1)
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            If Entry IsNot Nothing Then
+                Entry.Dispose()
+            End If
         End Sub
 
         ''' <summary>

@@ -58,7 +58,7 @@ Namespace System.DirectoryServices
     End Class
 
     Public Class SearchResultCollection
-        Implements IEnumerable
+        Implements IEnumerable, IDisposable
 
         Friend ReadOnly Results As New List(Of SearchResult)
 
@@ -77,6 +77,10 @@ Namespace System.DirectoryServices
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
             Return Results.GetEnumerator()
         End Function
+
+        ' The results hold no server resource: the connection stays open in LdapServer.
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
 
     End Class
 
