@@ -55,7 +55,7 @@ Partial Class admin_passwordresetportal_users_importad
             ' On every postback the privileged credentials in Session are reloaded for the
             ' selected domain. Load runs before the click handlers, so they always bind with that
             ' domain's account.
-            QueryPrivilegedAccountCredentials(CType(ADDomainComboBox.SelectedItem, WebControl).Attributes("PrivilegedAccountID"))
+            QueryPrivilegedAccountCredentials(ADDomainComboBox.SelectedItem.Attributes("PrivilegedAccountID"))
 
             SecurityGroupProcessed.Columns.Add("ObjectSID")
         End If
@@ -102,9 +102,9 @@ Partial Class admin_passwordresetportal_users_importad
                 listItem.Value = rowData("ADDomainNetBIOS")
                 ' The per-domain account ID, LDAP name and domain controller travel on the item as
                 ' attributes, and later handlers read them from the selected item.
-                CType(listItem, WebControl).Attributes.Add("PrivilegedAccountID", rowData("PrivilegedAccountID"))
-                CType(listItem, WebControl).Attributes.Add("ADDomainLDAP", rowData("ADDomainLDAP"))
-                CType(listItem, WebControl).Attributes.Add("DomainControllerFQDN", rowData("DomainControllerFQDN").ToString)
+                listItem.Attributes.Add("PrivilegedAccountID", rowData("PrivilegedAccountID"))
+                listItem.Attributes.Add("ADDomainLDAP", rowData("ADDomainLDAP"))
+                listItem.Attributes.Add("DomainControllerFQDN", rowData("DomainControllerFQDN").ToString)
 
                 ADDomainComboBox.Items.Insert(i, listItem)
 
@@ -168,10 +168,10 @@ Partial Class admin_passwordresetportal_users_importad
 
                 ' A configured domain controller takes precedence over the domain FQDN as the bind
                 ' target.
-                If CType(ADDomainComboBox.SelectedItem, WebControl).Attributes("DomainControllerFQDN").ToString = "" Then
+                If ADDomainComboBox.SelectedItem.Attributes("DomainControllerFQDN").ToString = "" Then
                     DomainDN = ADDomainComboBox.SelectedItem.Text
                 Else
-                    DomainDN = CType(ADDomainComboBox.SelectedItem, WebControl).Attributes("DomainControllerFQDN").ToString
+                    DomainDN = ADDomainComboBox.SelectedItem.Attributes("DomainControllerFQDN").ToString
                 End If
 
 
@@ -209,7 +209,7 @@ Partial Class admin_passwordresetportal_users_importad
                     Dim newItem As New RadListBoxItem(FilterString, strSID)
                     newItem.ImageUrl = "~/images/securitygroups_12x12.png"
 
-                    CType(newItem, WebControl).Attributes.Add("MemberType", "Active Directory Security Group")
+                    newItem.Attributes.Add("MemberType", "Active Directory Security Group")
 
                     SearchResultsListBox.Items.Add(newItem)
                 Next
@@ -282,10 +282,10 @@ Partial Class admin_passwordresetportal_users_importad
                 FoundAny = False
                 DomainDN = ""
 
-                If CType(ADDomainComboBox.SelectedItem, WebControl).Attributes("DomainControllerFQDN").ToString = "" Then
+                If ADDomainComboBox.SelectedItem.Attributes("DomainControllerFQDN").ToString = "" Then
                     DomainDN = ADDomainComboBox.SelectedItem.Text
                 Else
-                    DomainDN = CType(ADDomainComboBox.SelectedItem, WebControl).Attributes("DomainControllerFQDN").ToString
+                    DomainDN = ADDomainComboBox.SelectedItem.Attributes("DomainControllerFQDN").ToString
                 End If
 
 
@@ -322,18 +322,18 @@ Partial Class admin_passwordresetportal_users_importad
                         ' attributes below.
                         Dim newItem As New RadListBoxItem(Name, "")
                         newItem.ImageUrl = "~/images/useraccount_12x12.png"
-                        CType(newItem, WebControl).ToolTip = Name & " (" & UserLogonName & ")"
+                        newItem.ToolTip = Name & " (" & UserLogonName & ")"
 
-                        CType(newItem, WebControl).Attributes.Add("MemberType", "User Account")
+                        newItem.Attributes.Add("MemberType", "User Account")
                         ' The SID, user ID, email and UPN are cut to 100 characters and the names
                         ' to 50. The SAM account name is not cut.
-                        CType(newItem, WebControl).Attributes.Add("SID", Left(UserID, 100))
-                        CType(newItem, WebControl).Attributes.Add("UserID", Left(UserLogonName, 100))
-                        CType(newItem, WebControl).Attributes.Add("FirstName", Left(SearchResult.GetDirectoryEntry.Properties("givenname").Value, 50))
-                        CType(newItem, WebControl).Attributes.Add("Surname", Left(SearchResult.GetDirectoryEntry.Properties("sn").Value, 50))
-                        CType(newItem, WebControl).Attributes.Add("SAMAccountName", SearchResult.GetDirectoryEntry.Properties("SAMAccountName").Value)
-                        CType(newItem, WebControl).Attributes.Add("EmailAddress", Left(EmailAddress, 100))
-                        CType(newItem, WebControl).Attributes.Add("UserPrincipalName", Left(UserPrincipal, 100))
+                        newItem.Attributes.Add("SID", Left(UserID, 100))
+                        newItem.Attributes.Add("UserID", Left(UserLogonName, 100))
+                        newItem.Attributes.Add("FirstName", Left(SearchResult.GetDirectoryEntry.Properties("givenname").Value, 50))
+                        newItem.Attributes.Add("Surname", Left(SearchResult.GetDirectoryEntry.Properties("sn").Value, 50))
+                        newItem.Attributes.Add("SAMAccountName", SearchResult.GetDirectoryEntry.Properties("SAMAccountName").Value)
+                        newItem.Attributes.Add("EmailAddress", Left(EmailAddress, 100))
+                        newItem.Attributes.Add("UserPrincipalName", Left(UserPrincipal, 100))
 
                         SearchResultsListBox.Items.Add(newItem)
                         FoundAny = True
@@ -425,15 +425,15 @@ Partial Class admin_passwordresetportal_users_importad
 
         ' This is computed once per save, before the Try, so a failure here is not caught by the
         ' handler below.
-        Dim DefaultMaxPwdAgeInDays As Integer = ReturnDomainMaxPwdAgeInDays(ADDomainComboBox.SelectedItem.Text, CType(ADDomainComboBox.SelectedItem, WebControl).Attributes("DomainControllerFQDN").ToString, Session("PrivilegedAccountUserName").ToString, Session("PrivilegedAccountPassword").ToString)
+        Dim DefaultMaxPwdAgeInDays As Integer = ReturnDomainMaxPwdAgeInDays(ADDomainComboBox.SelectedItem.Text, ADDomainComboBox.SelectedItem.Attributes("DomainControllerFQDN").ToString, Session("PrivilegedAccountUserName").ToString, Session("PrivilegedAccountPassword").ToString)
 
         Try
             Dim DomainDN As String = ""
 
-            If CType(ADDomainComboBox.SelectedItem, WebControl).Attributes("DomainControllerFQDN").ToString = "" Then
+            If ADDomainComboBox.SelectedItem.Attributes("DomainControllerFQDN").ToString = "" Then
                 DomainDN = ADDomainComboBox.SelectedItem.Text
             Else
-                DomainDN = CType(ADDomainComboBox.SelectedItem, WebControl).Attributes("DomainControllerFQDN").ToString
+                DomainDN = ADDomainComboBox.SelectedItem.Attributes("DomainControllerFQDN").ToString
             End If
 
             Dim NumberOfLicenses As Integer = PasswordResetPortal.License.QueryNumberOfLicenses()
@@ -452,12 +452,12 @@ Partial Class admin_passwordresetportal_users_importad
                     Dim FoundPSO As Boolean
                     Dim ResultantPSO As String
 
-                    UserSID = CType(AddNewUserListBox.Items(i), WebControl).Attributes("SID")
-                    UserID = CType(AddNewUserListBox.Items(i), WebControl).Attributes("UserID")
-                    FirstName = CType(AddNewUserListBox.Items(i), WebControl).Attributes("FirstName")
-                    Surname = CType(AddNewUserListBox.Items(i), WebControl).Attributes("Surname")
-                    EmailAddress = CType(AddNewUserListBox.Items(i), WebControl).Attributes("EmailAddress")
-                    UserPrincipalName = CType(AddNewUserListBox.Items(i), WebControl).Attributes("UserPrincipalName")
+                    UserSID = AddNewUserListBox.Items(i).Attributes("SID")
+                    UserID = AddNewUserListBox.Items(i).Attributes("UserID")
+                    FirstName = AddNewUserListBox.Items(i).Attributes("FirstName")
+                    Surname = AddNewUserListBox.Items(i).Attributes("Surname")
+                    EmailAddress = AddNewUserListBox.Items(i).Attributes("EmailAddress")
+                    UserPrincipalName = AddNewUserListBox.Items(i).Attributes("UserPrincipalName")
 
                     If FirstName = Nothing Then
                         FirstName = ""
@@ -490,7 +490,7 @@ Partial Class admin_passwordresetportal_users_importad
                         Using PrincipalContext As New PrincipalContext(ContextType.Domain, DomainDN & ":636", Nothing, ContextOptions.Negotiate Or ContextOptions.SecureSocketLayer, Session("PrivilegedAccountUserName").ToString, Session("PrivilegedAccountPassword").ToString)
 
                             Dim UserPrincipal As UserPrincipal = New UserPrincipal(PrincipalContext)
-                            UserPrincipal.SamAccountName = CType(AddNewUserListBox.Items(i), WebControl).Attributes("SAMAccountName")
+                            UserPrincipal.SamAccountName = AddNewUserListBox.Items(i).Attributes("SAMAccountName")
 
                             Using objSearcher As New PrincipalSearcher
                                 objSearcher.QueryFilter = UserPrincipal
@@ -616,8 +616,8 @@ Partial Class admin_passwordresetportal_users_importad
         For i As Integer = SearchResultsListBox.Items.Count - 1 To 0 Step -1
             If SearchResultsListBox.Items(i).Selected Then
 
-                If CType(SearchResultsListBox.Items(i), WebControl).Attributes("MemberType") = "Active Directory Security Group" Then
-                    QuerySecurityGroupMembership(CType(SearchResultsListBox.Items(i), ControlItem).Text, ADDomainComboBox.SelectedItem.Text, CType(ADDomainComboBox.SelectedItem, WebControl).Attributes("DomainControllerFQDN").ToString, SearchResultsListBox.Items(i).Value)
+                If SearchResultsListBox.Items(i).Attributes("MemberType") = "Active Directory Security Group" Then
+                    QuerySecurityGroupMembership(SearchResultsListBox.Items(i).Text, ADDomainComboBox.SelectedItem.Text, ADDomainComboBox.SelectedItem.Attributes("DomainControllerFQDN").ToString, SearchResultsListBox.Items(i).Value)
 
                 Else
                     AddNewUserListBox.Items.Add(SearchResultsListBox.SelectedItem)
@@ -714,14 +714,14 @@ Partial Class admin_passwordresetportal_users_importad
 
                             Dim newItem As New RadListBoxItem(DisplayName, EmailAddress)
                             newItem.ImageUrl = "~/images/useraccount_12x12.png"
-                            CType(newItem, WebControl).ToolTip = DisplayName & " (" & UserID & ")"
-                            CType(newItem, WebControl).Attributes.Add("SID", SID)
-                            CType(newItem, WebControl).Attributes.Add("UserID", UserID)
-                            CType(newItem, WebControl).Attributes.Add("FirstName", FirstName)
-                            CType(newItem, WebControl).Attributes.Add("Surname", Surname)
-                            CType(newItem, WebControl).Attributes.Add("SAMAccountName", memberPrincipal.SamAccountName)
-                            CType(newItem, WebControl).Attributes.Add("EmailAddress", EmailAddress)
-                            CType(newItem, WebControl).Attributes.Add("UserPrincipalName", UserPrincipalName)
+                            newItem.ToolTip = DisplayName & " (" & UserID & ")"
+                            newItem.Attributes.Add("SID", SID)
+                            newItem.Attributes.Add("UserID", UserID)
+                            newItem.Attributes.Add("FirstName", FirstName)
+                            newItem.Attributes.Add("Surname", Surname)
+                            newItem.Attributes.Add("SAMAccountName", memberPrincipal.SamAccountName)
+                            newItem.Attributes.Add("EmailAddress", EmailAddress)
+                            newItem.Attributes.Add("UserPrincipalName", UserPrincipalName)
 
                             ' Members without a user ID are never added to the import list.
                             If UserID <> "" Then
@@ -827,7 +827,7 @@ Partial Class admin_passwordresetportal_users_importad
     End Sub
 
     Protected Sub ADDomainComboBox_SelectedIndexChanged(sender As Object, e As RadComboBoxSelectedIndexChangedEventArgs) Handles ADDomainComboBox.SelectedIndexChanged
-        QueryPrivilegedAccountCredentials(CType(ADDomainComboBox.SelectedItem, WebControl).Attributes("PrivilegedAccountID"))
+        QueryPrivilegedAccountCredentials(ADDomainComboBox.SelectedItem.Attributes("PrivilegedAccountID"))
     End Sub
 
 End Class

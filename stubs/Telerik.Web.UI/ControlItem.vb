@@ -1,8 +1,8 @@
 ' Stand-in for Telerik.Web.UI.ControlItem (commercial, not to be had here) and for the item
-' collections of RadComboBox and RadListBox. An item is a WebControl, so the page can cast it to
-' WebControl for its Attributes and ToolTip. Items are not child controls: the combo or list box
-' that holds them writes every item into its own view state (SaveItems) and builds them again on
-' postback (LoadItems), so Text, Value, ToolTip and Attributes survive.
+' collections of RadComboBox and RadListBox. An item is a WebControl, for the Attributes and
+' ToolTip that the page gives it. Items are not child controls: the combo or list box that holds
+' them writes every item into its own view state (SaveItems) and builds them again on postback
+' (LoadItems), so Text, Value, ToolTip and Attributes survive.
 
 Namespace Telerik.Web.UI
 
