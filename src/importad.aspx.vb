@@ -159,26 +159,26 @@ Partial Class admin_passwordresetportal_users_importad
                 Dim DirectoryEntry As DirectoryEntry
                 Dim DirectorySearcher As DirectorySearcher
                 Dim SearchResult As SearchResult
-                Dim DomainDN As String
+                Dim ADDomainFQDN As String
                 Dim FoundAny As Boolean
                 Dim FilterString As String
 
                 FoundAny = False
-                DomainDN = ""
+                ADDomainFQDN = ""
 
                 ' A configured domain controller takes precedence over the domain FQDN as the bind
                 ' target.
                 If ADDomainComboBox.SelectedItem.Attributes("DomainControllerFQDN").ToString = "" Then
-                    DomainDN = ADDomainComboBox.SelectedItem.Text
+                    ADDomainFQDN = ADDomainComboBox.SelectedItem.Text
                 Else
-                    DomainDN = ADDomainComboBox.SelectedItem.Attributes("DomainControllerFQDN").ToString
+                    ADDomainFQDN = ADDomainComboBox.SelectedItem.Attributes("DomainControllerFQDN").ToString
                 End If
 
 
                 DirectoryEntry = New DirectoryEntry
                 ' Port 636 is LDAP over SSL. The bind uses the privileged account from Session, so
                 ' QueryPrivilegedAccountCredentials must have run first.
-                DirectoryEntry = New DirectoryEntry("LDAP://" & DomainDN & ":636", Session("PrivilegedAccountUserName").ToString, Session("PrivilegedAccountPassword").ToString, AuthenticationTypes.Encryption)
+                DirectoryEntry = New DirectoryEntry("LDAP://" & ADDomainFQDN & ":636", Session("PrivilegedAccountUserName").ToString, Session("PrivilegedAccountPassword").ToString, AuthenticationTypes.Encryption)
 
                 DirectorySearcher = New DirectorySearcher(DirectoryEntry)
                 ' A non-zero page size turns on paged searching, so results beyond the server's
@@ -204,9 +204,9 @@ Partial Class admin_passwordresetportal_users_importad
                     Dim sid = New SecurityIdentifier(CType(SearchResult.Properties("objectSID")(0), Byte()), 0)
                     Dim strSID = sid.ToString()
 
-                    FilterString = SearchResult.GetDirectoryEntry.Properties("name").Value
+                    Dim GroupName As String = SearchResult.GetDirectoryEntry.Properties("name").Value
 
-                    Dim newItem As New RadListBoxItem(FilterString, strSID)
+                    Dim newItem As New RadListBoxItem(GroupName, strSID)
                     newItem.ImageUrl = "~/images/securitygroups_12x12.png"
 
                     newItem.Attributes.Add("MemberType", "Active Directory Security Group")
@@ -240,21 +240,21 @@ Partial Class admin_passwordresetportal_users_importad
     Public Function ReturnDomainMaxPwdAgeInDays(ByVal FQDN As String, ByVal DomainControllerFQDN As String, ByVal PrivilegedAccountUserName As String, ByVal PrivilegedAccountPassword As String) As Integer
 
         Dim iMaxPwdAgeInDays As Integer = 42
-        Dim obj As Object
+        Dim MaxPwdAge As Object
 
-        Dim DomainDN As String = ""
+        Dim ADDomainFQDN As String = ""
         If DomainControllerFQDN = "" Then
-            DomainDN = FQDN
+            ADDomainFQDN = FQDN
         Else
-            DomainDN = DomainControllerFQDN
+            ADDomainFQDN = DomainControllerFQDN
         End If
 
-        Dim objRoot As New DirectoryEntry("LDAP://" & DomainDN & ":636", PrivilegedAccountUserName, PrivilegedAccountPassword)
-        obj = objRoot.Properties("maxPwdAge").Value
+        Dim objRoot As New DirectoryEntry("LDAP://" & ADDomainFQDN & ":636", PrivilegedAccountUserName, PrivilegedAccountPassword)
+        MaxPwdAge = objRoot.Properties("maxPwdAge").Value
         ' maxPwdAge is a negative count of 100-nanosecond ticks split into two 32-bit halves. The
         ' halves are joined, then divided by -8.64E+11 ticks per day to give positive days. For
         ' example, -36288000000000 / -8.64E+11 = 42.
-        iMaxPwdAgeInDays = CInt(CDbl(((obj.HighPart * (2 ^ 32)) + obj.LowPart)) / -8.64E+11)
+        iMaxPwdAgeInDays = CInt(CDbl(((MaxPwdAge.HighPart * (2 ^ 32)) + MaxPwdAge.LowPart)) / -8.64E+11)
         objRoot.Dispose()
         Return iMaxPwdAgeInDays
 
@@ -268,29 +268,29 @@ Partial Class admin_passwordresetportal_users_importad
                 Dim DirectoryEntry As DirectoryEntry
                 Dim DirectorySearcher As DirectorySearcher
                 Dim SearchResult As SearchResult
-                Dim FilterString, Name, EmailAddress, UserLogonName, UserPrincipal, UserID As String
+                Dim FilterString, Name, EmailAddress, UserLogonName, UserPrincipalName, UserSID As String
                 Dim FoundAny As Boolean
-                Dim DomainDN As String
+                Dim ADDomainFQDN As String
 
                 FilterString = ""
                 Name = ""
                 EmailAddress = ""
                 UserLogonName = ""
-                UserID = ""
-                UserPrincipal = ""
+                UserSID = ""
+                UserPrincipalName = ""
 
                 FoundAny = False
-                DomainDN = ""
+                ADDomainFQDN = ""
 
                 If ADDomainComboBox.SelectedItem.Attributes("DomainControllerFQDN").ToString = "" Then
-                    DomainDN = ADDomainComboBox.SelectedItem.Text
+                    ADDomainFQDN = ADDomainComboBox.SelectedItem.Text
                 Else
-                    DomainDN = ADDomainComboBox.SelectedItem.Attributes("DomainControllerFQDN").ToString
+                    ADDomainFQDN = ADDomainComboBox.SelectedItem.Attributes("DomainControllerFQDN").ToString
                 End If
 
 
                 DirectoryEntry = New DirectoryEntry
-                DirectoryEntry = New DirectoryEntry("LDAP://" & DomainDN & ":636", Session("PrivilegedAccountUserName").ToString, Session("PrivilegedAccountPassword").ToString, AuthenticationTypes.Encryption)
+                DirectoryEntry = New DirectoryEntry("LDAP://" & ADDomainFQDN & ":636", Session("PrivilegedAccountUserName").ToString, Session("PrivilegedAccountPassword").ToString, AuthenticationTypes.Encryption)
 
                 DirectorySearcher = New DirectorySearcher(DirectoryEntry)
                 DirectorySearcher.PageSize = 1000
@@ -311,12 +311,12 @@ Partial Class admin_passwordresetportal_users_importad
                     ' all lower case.
                     UserLogonName = LCase(ADDomainComboBox.SelectedValue & "\" & SearchResult.GetDirectoryEntry.Properties("SAMAccountName").Value)
                     EmailAddress = SearchResult.GetDirectoryEntry.Properties("mail").Value
-                    UserPrincipal = SearchResult.GetDirectoryEntry.Properties("UserPrincipalName").Value
+                    UserPrincipalName = SearchResult.GetDirectoryEntry.Properties("UserPrincipalName").Value
 
                     Dim sid = New SecurityIdentifier(CType(SearchResult.GetDirectoryEntry.Properties("objectSid").Item(0), Byte()), 0)
-                    UserID = sid.ToString()
+                    UserSID = sid.ToString()
 
-                    If UserLogonName <> "" And UserID <> "" Then
+                    If UserLogonName <> "" And UserSID <> "" Then
 
                         ' The item value is empty; everything needed on save is carried in the
                         ' attributes below.
@@ -327,13 +327,13 @@ Partial Class admin_passwordresetportal_users_importad
                         newItem.Attributes.Add("MemberType", "User Account")
                         ' The SID, user ID, email and UPN are cut to 100 characters and the names
                         ' to 50. The SAM account name is not cut.
-                        newItem.Attributes.Add("SID", Left(UserID, 100))
+                        newItem.Attributes.Add("SID", Left(UserSID, 100))
                         newItem.Attributes.Add("UserID", Left(UserLogonName, 100))
                         newItem.Attributes.Add("FirstName", Left(SearchResult.GetDirectoryEntry.Properties("givenname").Value, 50))
                         newItem.Attributes.Add("Surname", Left(SearchResult.GetDirectoryEntry.Properties("sn").Value, 50))
                         newItem.Attributes.Add("SAMAccountName", SearchResult.GetDirectoryEntry.Properties("SAMAccountName").Value)
                         newItem.Attributes.Add("EmailAddress", Left(EmailAddress, 100))
-                        newItem.Attributes.Add("UserPrincipalName", Left(UserPrincipal, 100))
+                        newItem.Attributes.Add("UserPrincipalName", Left(UserPrincipalName, 100))
 
                         SearchResultsListBox.Items.Add(newItem)
                         FoundAny = True
@@ -428,12 +428,12 @@ Partial Class admin_passwordresetportal_users_importad
         Dim DefaultMaxPwdAgeInDays As Integer = ReturnDomainMaxPwdAgeInDays(ADDomainComboBox.SelectedItem.Text, ADDomainComboBox.SelectedItem.Attributes("DomainControllerFQDN").ToString, Session("PrivilegedAccountUserName").ToString, Session("PrivilegedAccountPassword").ToString)
 
         Try
-            Dim DomainDN As String = ""
+            Dim ADDomainFQDN As String = ""
 
             If ADDomainComboBox.SelectedItem.Attributes("DomainControllerFQDN").ToString = "" Then
-                DomainDN = ADDomainComboBox.SelectedItem.Text
+                ADDomainFQDN = ADDomainComboBox.SelectedItem.Text
             Else
-                DomainDN = ADDomainComboBox.SelectedItem.Attributes("DomainControllerFQDN").ToString
+                ADDomainFQDN = ADDomainComboBox.SelectedItem.Attributes("DomainControllerFQDN").ToString
             End If
 
             Dim NumberOfLicenses As Integer = PasswordResetPortal.License.QueryNumberOfLicenses()
@@ -487,7 +487,7 @@ Partial Class admin_passwordresetportal_users_importad
 
                         ' A separate SSL-bound context is opened for each user and disposed once
                         ' that user is processed.
-                        Using PrincipalContext As New PrincipalContext(ContextType.Domain, DomainDN & ":636", Nothing, ContextOptions.Negotiate Or ContextOptions.SecureSocketLayer, Session("PrivilegedAccountUserName").ToString, Session("PrivilegedAccountPassword").ToString)
+                        Using PrincipalContext As New PrincipalContext(ContextType.Domain, ADDomainFQDN & ":636", Nothing, ContextOptions.Negotiate Or ContextOptions.SecureSocketLayer, Session("PrivilegedAccountUserName").ToString, Session("PrivilegedAccountPassword").ToString)
 
                             Dim UserPrincipal As UserPrincipal = New UserPrincipal(PrincipalContext)
                             UserPrincipal.SamAccountName = AddNewUserListBox.Items(i).Attributes("SAMAccountName")
@@ -509,15 +509,15 @@ Partial Class admin_passwordresetportal_users_importad
                                     End If
 
                                     Dim objRDE As DirectoryEntry = TryCast(objResult.GetUnderlyingObject(), DirectoryEntry)
-                                    Dim objDE As DirectorySearcher = New DirectorySearcher(objRDE)
+                                    Dim objUserSearcher As DirectorySearcher = New DirectorySearcher(objRDE)
 
                                     ' msDS-ResultantPSO is a constructed attribute. It is returned
                                     ' only when it is named in PropertiesToLoad.
-                                    objDE.PropertiesToLoad.Add("msDS-ResultantPSO")
-                                    Dim srcR As SearchResultCollection = objDE.FindAll()
+                                    objUserSearcher.PropertiesToLoad.Add("msDS-ResultantPSO")
+                                    Dim objUserResults As SearchResultCollection = objUserSearcher.FindAll()
 
-                                    If srcR IsNot Nothing AndAlso srcR.Count > 0 Then
-                                        Dim data As ResultPropertyCollection = srcR(0).Properties
+                                    If objUserResults IsNot Nothing AndAlso objUserResults.Count > 0 Then
+                                        Dim data As ResultPropertyCollection = objUserResults(0).Properties
 
                                         For Each k As String In data.PropertyNames
                                             ' Property names in a ResultPropertyCollection come
@@ -532,8 +532,8 @@ Partial Class admin_passwordresetportal_users_importad
                                         Next k
                                     End If
 
-                                    srcR.Dispose()
-                                    objDE.Dispose()
+                                    objUserResults.Dispose()
+                                    objUserSearcher.Dispose()
 
 
                                     If FoundPSO = True Then
@@ -542,7 +542,7 @@ Partial Class admin_passwordresetportal_users_importad
 
                                         ' The PSO is read by its distinguished name on the same
                                         ' server and port as the user search.
-                                        Dim entry As DirectoryEntry = New DirectoryEntry("LDAP://" & DomainDN & ":636/" & ResultantPSO, Session("PrivilegedAccountUserName").ToString, Session("PrivilegedAccountPassword").ToString)
+                                        Dim entry As DirectoryEntry = New DirectoryEntry("LDAP://" & ADDomainFQDN & ":636/" & ResultantPSO, Session("PrivilegedAccountUserName").ToString, Session("PrivilegedAccountPassword").ToString)
                                         Dim adSearch As DirectorySearcher = New DirectorySearcher(entry)
 
                                         adSearch.Filter = "(objectClass=msDS-PasswordSettings)"
