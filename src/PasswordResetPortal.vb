@@ -28,7 +28,7 @@ Namespace PasswordResetPortal
         ''' </summary>
         Public Shared Function QueryAllDomainsSortedByFQDNLength() As DataTable
 
-            Dim dt As DataTable = QueryADDomains(New String(0) {""})
+            Dim dt As DataTable = QueryADDomains(New String() {""})
 
             dt.Columns.Add("FQDNLength", GetType(Integer), "LEN(FQDN)")
             dt.DefaultView.Sort = "FQDNLength DESC"

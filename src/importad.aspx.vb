@@ -88,7 +88,7 @@ Partial Class admin_passwordresetportal_users_importad
         Dim i As Integer = 0
 
         Dim results As New DataTable
-        results = PasswordResetPortal.ActiveDirectory.QueryADDomains(New String(0) {""})
+        results = PasswordResetPortal.ActiveDirectory.QueryADDomains(New String() {""})
 
         If results.Rows.Count = 0 Then
             HttpContext.Current.Session("FunctionCall") = "Page = " & Me.Page.Request.Url.AbsolutePath & ", Method = " & System.Reflection.MethodBase.GetCurrentMethod.Name.ToString
@@ -120,7 +120,7 @@ Partial Class admin_passwordresetportal_users_importad
 
         results.Dispose()
 
-        ADDomainComboBox.SelectedIndex = "0"
+        ADDomainComboBox.SelectedIndex = 0
 
     End Sub
 
@@ -175,7 +175,6 @@ Partial Class admin_passwordresetportal_users_importad
                 End If
 
 
-                DirectoryEntry = New DirectoryEntry
                 ' Port 636 is LDAP over SSL. The bind uses the privileged account from Session, so
                 ' QueryPrivilegedAccountCredentials must have run first.
                 DirectoryEntry = New DirectoryEntry("LDAP://" & ADDomainFQDN & ":636", Session("PrivilegedAccountUserName").ToString, Session("PrivilegedAccountPassword").ToString, AuthenticationTypes.Encryption)
@@ -185,8 +184,6 @@ Partial Class admin_passwordresetportal_users_importad
                 ' per-query limit are still returned.
                 DirectorySearcher.PageSize = 1000
                 DirectorySearcher.SearchScope = SearchScope.Subtree
-                Dim timeout As TimeSpan = DirectorySearcher.ServerTimeLimit
-                DirectorySearcher.ServerTimeLimit = timeout
 
                 ' The backslash is escaped first. Otherwise the backslashes added by the later
                 ' replacements would be escaped a second time. An asterisk is left unescaped, so
@@ -252,9 +249,9 @@ Partial Class admin_passwordresetportal_users_importad
         Dim objRoot As New DirectoryEntry("LDAP://" & ADDomainFQDN & ":636", PrivilegedAccountUserName, PrivilegedAccountPassword)
         MaxPwdAge = objRoot.Properties("maxPwdAge").Value
         ' maxPwdAge is a negative count of 100-nanosecond ticks split into two 32-bit halves. The
-        ' halves are joined, then divided by -8.64E+11 ticks per day to give positive days. For
-        ' example, -36288000000000 / -8.64E+11 = 42.
-        iMaxPwdAgeInDays = CInt(CDbl(((MaxPwdAge.HighPart * (2 ^ 32)) + MaxPwdAge.LowPart)) / -8.64E+11)
+        ' halves are joined, then divided by the negated ticks per day to give positive days. For
+        ' example, -36288000000000 / -864000000000 = 42.
+        iMaxPwdAgeInDays = CInt(CDbl(((MaxPwdAge.HighPart * (2 ^ 32)) + MaxPwdAge.LowPart)) / -TimeSpan.TicksPerDay)
         objRoot.Dispose()
         Return iMaxPwdAgeInDays
 
@@ -289,14 +286,11 @@ Partial Class admin_passwordresetportal_users_importad
                 End If
 
 
-                DirectoryEntry = New DirectoryEntry
                 DirectoryEntry = New DirectoryEntry("LDAP://" & ADDomainFQDN & ":636", Session("PrivilegedAccountUserName").ToString, Session("PrivilegedAccountPassword").ToString, AuthenticationTypes.Encryption)
 
                 DirectorySearcher = New DirectorySearcher(DirectoryEntry)
                 DirectorySearcher.PageSize = 1000
                 DirectorySearcher.SearchScope = SearchScope.Subtree
-                Dim timeout As TimeSpan = DirectorySearcher.ServerTimeLimit
-                DirectorySearcher.ServerTimeLimit = timeout
 
                 FilterString = LCase(SearchTextBox.Text).Replace("\", "\5c").Replace("(", "\28").Replace(")", "\29").Replace(ChrW(0), "\00")
                 ' This matches users plus standalone and group managed service accounts on a
@@ -538,7 +532,6 @@ Partial Class admin_passwordresetportal_users_importad
 
                                     If FoundPSO = True Then
                                         Const MaximumPasswordAgeString As String = "msDS-MaximumPasswordAge"
-                                        Dim maxPasswordAge As Double = 0
 
                                         ' The PSO is read by its distinguished name on the same
                                         ' server and port as the user search.
@@ -548,7 +541,7 @@ Partial Class admin_passwordresetportal_users_importad
                                         adSearch.Filter = "(objectClass=msDS-PasswordSettings)"
                                         adSearch.SearchScope = SearchScope.Subtree
 
-                                        adSearch.PropertiesToLoad.AddRange(New String(0) {"msDS-MaximumPasswordAge"})
+                                        adSearch.PropertiesToLoad.AddRange(New String() {MaximumPasswordAgeString})
 
                                         ' If the PSO lookup throws or finds no PSO, the error is
                                         ' logged and the user gets the domain-wide maximum.
@@ -561,9 +554,7 @@ Partial Class admin_passwordresetportal_users_importad
                                             ' ticks, so the absolute value is taken before
                                             ' dividing. For example, |-36288000000000| /
                                             ' 864000000000 = 42 days.
-                                            maxPasswordAge = CType(longValue / TimeSpan.TicksPerDay, Double)
-
-                                            MaximumPasswordAge = maxPasswordAge
+                                            MaximumPasswordAge = longValue / TimeSpan.TicksPerDay
                                             searchResults.Dispose()
 
                                         Catch ex As Exception

@@ -18,9 +18,6 @@ Namespace System.DirectoryServices
         Private EntryDn As String
         Private EntryProperties As PropertyCollection
 
-        Public Sub New()
-        End Sub
-
         ''' <summary>
         ''' "LDAP://host:port" is the domain root, "LDAP://host:port/dn" that entry. Nothing is sent to
         ''' the server before the entry is used, as with ADSI.

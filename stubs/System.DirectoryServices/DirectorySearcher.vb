@@ -19,7 +19,6 @@ Namespace System.DirectoryServices
 
         Public Property Filter As String = "(objectClass=*)"
         Public Property SearchScope As SearchScope = SearchScope.Subtree
-        Public Property ServerTimeLimit As TimeSpan = TimeSpan.FromSeconds(-1)
         Public ReadOnly Property PropertiesToLoad As New Collections.Specialized.StringCollection
 
         ' AD pages results past its 1000-entry limit; the stand-in directory has no size limit for
@@ -33,9 +32,6 @@ Namespace System.DirectoryServices
 
             Dim Constraints As New Novell.Directory.Ldap.LdapSearchConstraints
             Constraints.MaxResults = 0
-            If ServerTimeLimit > TimeSpan.Zero Then
-                Constraints.ServerTimeLimit = CInt(ServerTimeLimit.TotalSeconds)
-            End If
 
             Dim Attributes As String() = Nothing
             If PropertiesToLoad.Count > 0 Then
