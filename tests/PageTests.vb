@@ -1,4 +1,4 @@
-' The page's own jobs over HTTP: opening, its two redirects, switching domain, the search mode and
+' The page itself over HTTP: opening, its two redirects, switching domain, the search mode and
 ' Cancel.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
